@@ -430,19 +430,18 @@ Public Class Edicom
         Try
             Dim p As String = System.Windows.Forms.Application.StartupPath & "\openssl.exe"
             Dim Comnado1 As String = "x509 -inform DER -in " & ArgumentoSeguro(mRutaCer) & " -out " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\certificado.pem")
-            ' Process.Start returns without waiting for openssl to exit. The one-second sleep is
-            ' the only pause between these steps.
-            System.Diagnostics.Process.Start(p, Comnado1)
+            ' Each step waits for its openssl to exit, so the next one finds the files it reads.
+            System.Diagnostics.Process.Start(p, Comnado1).WaitForExit()
             ' The key password is placed on the openssl command line as "pass:" followed by the
             ' password.
             Dim Comnado2 As String = "pkcs8 -inform DER -in " & ArgumentoSeguro(mRutaKey) & " -passin " & ArgumentoSeguro("pass:" & mPwdKey) & " -out " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\llave.pem")
-            System.Diagnostics.Process.Start(p, Comnado2)
+            System.Diagnostics.Process.Start(p, Comnado2).WaitForExit()
             Dim Comnado3 As String = "pkcs12 -export -out " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\archivo.pfx") & " -inkey " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\llave.pem") & " -in " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\certificado.pem") & " -passout " & ArgumentoSeguro("pass:" & mPwdPfx)
-            System.Diagnostics.Process.Start(p, Comnado3)
+            System.Diagnostics.Process.Start(p, Comnado3).WaitForExit()
             System.Threading.Thread.Sleep(1000)
             Dim Comnado5 As String = "base64 -in " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\archivo.pfx") & " -out " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\archivo.pem")
 
-            System.Diagnostics.Process.Start(p, Comnado5)
+            System.Diagnostics.Process.Start(p, Comnado5).WaitForExit()
             Dim pfxTemp As String = System.Windows.Forms.Application.StartupPath & "\archivo.pfx"
             mPfx = Modulo.ConvertBytes(pfxTemp)
         Catch ex As Exception
