@@ -158,13 +158,13 @@ Public Class Edicom
             total = FirmaSAT.Sat.GetXmlAttribute(mRutaXMLCFDI, "Total", "cfdi:Comprobante")
             rfcReceptor = FirmaSAT.Sat.GetXmlAttribute(mRutaXMLCFDI, "Rfc", "cfdi:Receptor")
             ' For example, the key "C:\certs\emisor.key" gives "C:\certs\emisor_pfx.pem". The PFX
-            ' inside is written with an empty password.
+            ' inside is protected with the key's password, and the file is deleted once read.
             ead = System.IO.Path.GetDirectoryName(mRutaKey) & "\" & System.IO.Path.GetFileNameWithoutExtension(mRutaKey) & "_pfx.pem"
             errorCertificado = CryptoSysPKI.Pfx.MakeFile(ead, mRutaCer, mRutaKey, mPwdKey, "", CryptoSysPKI.Pfx.Options.FormatPem)
-            ' Success is judged by the PEM file existing, not by errorCertificado, so a file left
-            ' by an earlier run also passes this check.
-            If System.IO.File.Exists(ead) Then
+            ' Success is judged by errorCertificado, so a file left by an earlier run is not sent.
+            If errorCertificado = 0 Then
                 Dim llave = My.Computer.FileSystem.ReadAllText(ead)
+                System.IO.File.Delete(ead)
                 llave = llave.Replace("-----BEGIN PKCS12-----", "")
                 llave = llave.Replace("-----END PKCS12-----", "")
                 ' With the PKCS12 armor lines removed, only base64 text and line breaks remain.
@@ -251,8 +251,9 @@ Public Class Edicom
 
             ead = System.IO.Path.GetDirectoryName(mRutaKey) & "\" & System.IO.Path.GetFileNameWithoutExtension(mRutaKey) & "_pfx.pem"
             errorCertificado = CryptoSysPKI.Pfx.MakeFile(ead, mRutaCer, mRutaKey, mPwdKey, "", CryptoSysPKI.Pfx.Options.FormatPem)
-            If System.IO.File.Exists(ead) Then
+            If errorCertificado = 0 Then
                 Dim llave = My.Computer.FileSystem.ReadAllText(ead)
+                System.IO.File.Delete(ead)
                 llave = llave.Replace("-----BEGIN PKCS12-----", "")
                 llave = llave.Replace("-----END PKCS12-----", "")
                 Dim PFX() As Byte = Convert.FromBase64String(llave)
@@ -357,8 +358,9 @@ Public Class Edicom
             Dim ead As String
             ead = System.IO.Path.GetDirectoryName(mRutaKey) & "\" & System.IO.Path.GetFileNameWithoutExtension(mRutaKey) & "_pfx.pem"
             errorCertificado = CryptoSysPKI.Pfx.MakeFile(ead, mRutaCer, mRutaKey, mPwdKey, "", CryptoSysPKI.Pfx.Options.FormatPem)
-            If System.IO.File.Exists(ead) Then
+            If errorCertificado = 0 Then
                 Dim llave = My.Computer.FileSystem.ReadAllText(ead)
+                System.IO.File.Delete(ead)
                 llave = llave.Replace("-----BEGIN PKCS12-----", "")
                 llave = llave.Replace("-----END PKCS12-----", "")
                 Dim PFX() As Byte = Convert.FromBase64String(llave)
@@ -647,7 +649,6 @@ Public Class Edicom
                 If mModoPruebas Then
                     ArBytSigned = pruebacFdi.getCfdiTest(mUser, mpwd, ArBytSigned)  ' Funciona correctamente
                 Else
-                    pruebacFdi.getCfdi(mUser, mpwd, ArBytSigned)
                     ArBytSigned = pruebacFdi.getCfdi(mUser, mpwd, ArBytSigned)
                 End If
 
@@ -680,7 +681,7 @@ Public Class Edicom
                 Modulo.ConstruirArchivoTexto(FileNameLogCancel, fechahora & mDescripcionError, "")
             End If
             'Consulta cual es el problema:
-            r = "<XML><ERROR>Tiempo de espera alcanzado</ERROR></XML>"
+            r = "<XML><ERROR>" & SecurityElement.Escape(mDescripcionError) & "</ERROR></XML>"
             ' This file is written for every failure, including the already-stamped case that is
             ' recovered below.
             modxmlRespuesta.ConstruirArchivoTexto(mRutaArchivoOut, r, "")

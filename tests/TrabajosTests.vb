@@ -15,14 +15,28 @@ Public Class TrabajosTests
     End Sub
 
     <Fact>
-    Public Sub TimbraFacturaEnProduccionYLaRecuperaPorUuid()
+    Public Sub TimbraFacturaEnProduccion()
         Dim edicom = Ejecutar("Accion=SOLOTIMBRAR|ModoPruebas=0|RutaArchivo=" & Ruta("factura.xml") & "|RutaArchivoOut=" & Ruta("error.xml"))
 
         Dim timbrada As String = File.ReadAllText(Ruta("factura.xml"))
         Assert.Contains("<tfd:TimbreFiscalDigital", timbrada)
         Assert.Equal(timbrada, edicom.Ack)
         Assert.Equal("", edicom.DescripcionError)
-        Assert.Equal("<XML><ERROR>Tiempo de espera alcanzado</ERROR></XML>", File.ReadAllText(Ruta("error.xml")))
+        ' Sent once, so the service has nothing to refuse and no error file is written.
+        Assert.False(File.Exists(Ruta("error.xml")))
+    End Sub
+
+    <Fact>
+    Public Sub RecuperaPorUuidUnaFacturaYaTimbrada()
+        File.Copy(Ruta("factura.xml"), Ruta("copia.xml"))
+        Dim uuid As String = Timbrar("factura.xml")
+
+        Dim edicom = Ejecutar("Accion=SOLOTIMBRAR|ModoPruebas=0|RutaArchivo=" & Ruta("copia.xml"))
+
+        Dim recuperada As String = File.ReadAllText(Ruta("copia.xml"))
+        Assert.Contains("UUID=""" & uuid & """", recuperada)
+        Assert.Equal(recuperada, edicom.Ack)
+        Assert.Equal("", edicom.DescripcionError)
     End Sub
 
     <Fact>
@@ -53,6 +67,7 @@ Public Class TrabajosTests
         Assert.StartsWith("<Acuse", edicom.Ack)
         Assert.Contains("<Estado>Cancelado</Estado>", edicom.Ack)
         Assert.Contains("<UUID>" & uuid & "</UUID>", File.ReadAllText(Ruta("acuse.xml")))
+        Assert.False(File.Exists(Ruta("demo_pfx.pem")))
     End Sub
 
     <Fact>
@@ -64,6 +79,7 @@ Public Class TrabajosTests
         Assert.Equal("", edicom.DescripcionError)
         Assert.StartsWith("<Acuse", edicom.Ack)
         Assert.Contains("<UUID>" & uuid & "</UUID>", edicom.Ack)
+        Assert.False(File.Exists(Ruta("demo_pfx.pem")))
     End Sub
 
     <Fact>
@@ -76,6 +92,7 @@ Public Class TrabajosTests
         Assert.Equal("", edicom.DescripcionError)
         Assert.StartsWith("<Acuse", edicom.Ack)
         Assert.Contains("<UUID>" & uuid & "</UUID>", edicom.Ack)
+        Assert.False(File.Exists(Ruta("demo_pfx.pem")))
     End Sub
 
     <Fact>
