@@ -272,7 +272,7 @@ Public Class Edicom
                     ' The file holds the user name, both RFCs, the UUID and the total, with no
                     ' separator between each label and its value. Both log files receive this same
                     ' text.
-                    parametroslog = "Usuario" & mUser & System.Convert.ToChar(13) & System.Convert.ToChar(10) & "RFCEmisor" & mRfc & System.Convert.ToChar(13) & System.Convert.ToChar(10) & "RFCReceptor" & rfcReceptor & System.Convert.ToChar(13) & System.Convert.ToChar(10) & "UUID" & mUuid & System.Convert.ToChar(13) & System.Convert.ToChar(10) & "TOTAL" & total
+                    parametroslog = "Usuario" & mUser & vbCrLf & "RFCEmisor" & mRfc & vbCrLf & "RFCReceptor" & rfcReceptor & vbCrLf & "UUID" & mUuid & vbCrLf & "TOTAL" & total
                     Modulo.ConstruirArchivoTexto(FileNameLogCancel, parametroslog, "")
                     FileNameLogCancel = System.Windows.Forms.Application.StartupPath & "\LOG_ContenidoCFDICancelar.txt"
                     Modulo.ConstruirArchivoTexto(FileNameLogCancel, parametroslog, "")
@@ -312,14 +312,14 @@ Public Class Edicom
 
                 ' Values are concatenated without XML escaping, so a provider text containing "<"
                 ' or "&" makes this block malformed XML.
-                ResultadoCodigo = "<RespuestaPac>" & System.Convert.ToChar(13) & System.Convert.ToChar(10) &
-                                  "<CodigoEstatus>" & System.Convert.ToString(CancelaQueryData.statusCode) & "</CodigoEstatus>" & System.Convert.ToChar(13) & System.Convert.ToChar(10) &
-                                  "<EsCancelable>" & System.Convert.ToString(CancelaQueryData.isCancelable) & "</EsCancelable>" & System.Convert.ToChar(13) & System.Convert.ToChar(10) &
-                                  "<Estado>" & System.Convert.ToString(CancelaQueryData.status) & "</Estado>" & System.Convert.ToChar(13) & System.Convert.ToChar(10) &
-                                  "<EstatusCancelacion>" & System.Convert.ToString(CancelaQueryData.cancelStatus) & "</EstatusCancelacion>" & System.Convert.ToChar(13) & System.Convert.ToChar(10) &
-                                  "<EstatusUUID>" & System.Convert.ToString(CancelaR.statusCode) & "</EstatusUUID>" & System.Convert.ToChar(13) & System.Convert.ToChar(10) &
-                                  "<Estatus2UUID>" & System.Convert.ToString(CancelaR.status) & "</Estatus2UUID>" & System.Convert.ToChar(13) & System.Convert.ToChar(10) &
-                                  "<UUID>" & System.Convert.ToString(CancelaR.uuid) & "</UUID>" & System.Convert.ToChar(13) & System.Convert.ToChar(10) &
+                ResultadoCodigo = "<RespuestaPac>" & vbCrLf &
+                                  "<CodigoEstatus>" & CancelaQueryData.statusCode & "</CodigoEstatus>" & vbCrLf &
+                                  "<EsCancelable>" & CancelaQueryData.isCancelable & "</EsCancelable>" & vbCrLf &
+                                  "<Estado>" & CancelaQueryData.status & "</Estado>" & vbCrLf &
+                                  "<EstatusCancelacion>" & CancelaQueryData.cancelStatus & "</EstatusCancelacion>" & vbCrLf &
+                                  "<EstatusUUID>" & CancelaR.statusCode & "</EstatusUUID>" & vbCrLf &
+                                  "<Estatus2UUID>" & CancelaR.status & "</Estatus2UUID>" & vbCrLf &
+                                  "<UUID>" & CancelaR.uuid & "</UUID>" & vbCrLf &
                                   "</RespuestaPac>"
 
 
@@ -331,12 +331,12 @@ Public Class Edicom
                 ' Only an exact "Cancelado" writes the decoded ack to mRutaArchivo. Any other
                 ' status leaves mack holding only a line break followed by the status block.
                 If CancelaQueryData.status = "Cancelado" Then
-                    mack = Resultado & System.Convert.ToChar(13) & System.Convert.ToChar(10) & ResultadoCodigo
+                    mack = Resultado & vbCrLf & ResultadoCodigo
                     If Resultado.Trim <> "" And mRutaArchivo.Trim <> "" Then
                         Modulo.ConstruirArchivoTexto(mRutaArchivo, Resultado, mDescripcionError)
                     End If
                 Else
-                    mack = "" & System.Convert.ToChar(13) & System.Convert.ToChar(10) & ResultadoCodigo
+                    mack = "" & vbCrLf & ResultadoCodigo
                 End If
             Else
                 mDescripcionError = "No se pudo leer el archivo pfx"
