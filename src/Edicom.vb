@@ -154,17 +154,17 @@ Public Class Edicom
         Try
             Dim total, rfcReceptor As String
             Dim errorCertificado As Integer
-            Dim ead As String
+            Dim rutaPem As String
             total = FirmaSAT.Sat.GetXmlAttribute(mRutaXMLCFDI, "Total", "cfdi:Comprobante")
             rfcReceptor = FirmaSAT.Sat.GetXmlAttribute(mRutaXMLCFDI, "Rfc", "cfdi:Receptor")
             ' For example, the key "C:\certs\emisor.key" gives "C:\certs\emisor_pfx.pem". The PFX
             ' inside is protected with the key's password, and the file is deleted once read.
-            ead = System.IO.Path.GetDirectoryName(mRutaKey) & "\" & System.IO.Path.GetFileNameWithoutExtension(mRutaKey) & "_pfx.pem"
-            errorCertificado = CryptoSysPKI.Pfx.MakeFile(ead, mRutaCer, mRutaKey, mPwdKey, "", CryptoSysPKI.Pfx.Options.FormatPem)
+            rutaPem = System.IO.Path.GetDirectoryName(mRutaKey) & "\" & System.IO.Path.GetFileNameWithoutExtension(mRutaKey) & "_pfx.pem"
+            errorCertificado = CryptoSysPKI.Pfx.MakeFile(rutaPem, mRutaCer, mRutaKey, mPwdKey, "", CryptoSysPKI.Pfx.Options.FormatPem)
             ' Success is judged by errorCertificado, so a file left by an earlier run is not sent.
             If errorCertificado = 0 Then
-                Dim llave = My.Computer.FileSystem.ReadAllText(ead)
-                System.IO.File.Delete(ead)
+                Dim llave = My.Computer.FileSystem.ReadAllText(rutaPem)
+                System.IO.File.Delete(rutaPem)
                 llave = llave.Replace("-----BEGIN PKCS12-----", "")
                 llave = llave.Replace("-----END PKCS12-----", "")
                 ' With the PKCS12 armor lines removed, only base64 text and line breaks remain.
@@ -214,7 +214,7 @@ Public Class Edicom
         Try
             Dim total, rfcReceptor, xml As String
             Dim errorCertificado As Integer
-            Dim ead As String
+            Dim rutaPem As String
             System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
             ' The second assignment replaces the first. Invariant culture makes Double.TryParse
             ' read "." as the decimal separator ("1160.50" gives 1160.5). The culture stays set on
@@ -249,11 +249,11 @@ Public Class Edicom
                 TOTold = 0
             End If
 
-            ead = System.IO.Path.GetDirectoryName(mRutaKey) & "\" & System.IO.Path.GetFileNameWithoutExtension(mRutaKey) & "_pfx.pem"
-            errorCertificado = CryptoSysPKI.Pfx.MakeFile(ead, mRutaCer, mRutaKey, mPwdKey, "", CryptoSysPKI.Pfx.Options.FormatPem)
+            rutaPem = System.IO.Path.GetDirectoryName(mRutaKey) & "\" & System.IO.Path.GetFileNameWithoutExtension(mRutaKey) & "_pfx.pem"
+            errorCertificado = CryptoSysPKI.Pfx.MakeFile(rutaPem, mRutaCer, mRutaKey, mPwdKey, "", CryptoSysPKI.Pfx.Options.FormatPem)
             If errorCertificado = 0 Then
-                Dim llave = My.Computer.FileSystem.ReadAllText(ead)
-                System.IO.File.Delete(ead)
+                Dim llave = My.Computer.FileSystem.ReadAllText(rutaPem)
+                System.IO.File.Delete(rutaPem)
                 llave = llave.Replace("-----BEGIN PKCS12-----", "")
                 llave = llave.Replace("-----END PKCS12-----", "")
                 Dim PFX() As Byte = Convert.FromBase64String(llave)
@@ -355,12 +355,12 @@ Public Class Edicom
     Sub cancelaCFDiRet()
         Try
             Dim errorCertificado As Integer
-            Dim ead As String
-            ead = System.IO.Path.GetDirectoryName(mRutaKey) & "\" & System.IO.Path.GetFileNameWithoutExtension(mRutaKey) & "_pfx.pem"
-            errorCertificado = CryptoSysPKI.Pfx.MakeFile(ead, mRutaCer, mRutaKey, mPwdKey, "", CryptoSysPKI.Pfx.Options.FormatPem)
+            Dim rutaPem As String
+            rutaPem = System.IO.Path.GetDirectoryName(mRutaKey) & "\" & System.IO.Path.GetFileNameWithoutExtension(mRutaKey) & "_pfx.pem"
+            errorCertificado = CryptoSysPKI.Pfx.MakeFile(rutaPem, mRutaCer, mRutaKey, mPwdKey, "", CryptoSysPKI.Pfx.Options.FormatPem)
             If errorCertificado = 0 Then
-                Dim llave = My.Computer.FileSystem.ReadAllText(ead)
-                System.IO.File.Delete(ead)
+                Dim llave = My.Computer.FileSystem.ReadAllText(rutaPem)
+                System.IO.File.Delete(rutaPem)
                 llave = llave.Replace("-----BEGIN PKCS12-----", "")
                 llave = llave.Replace("-----END PKCS12-----", "")
                 Dim PFX() As Byte = Convert.FromBase64String(llave)
@@ -431,19 +431,19 @@ Public Class Edicom
     Sub GeneraPFX()
         Try
             Dim p As String = System.Windows.Forms.Application.StartupPath & "\openssl.exe"
-            Dim Comnado1 As String = "x509 -inform DER -in " & ArgumentoSeguro(mRutaCer) & " -out " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\certificado.pem")
+            Dim Comando1 As String = "x509 -inform DER -in " & ArgumentoSeguro(mRutaCer) & " -out " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\certificado.pem")
             ' Each step waits for its openssl to exit, so the next one finds the files it reads.
-            System.Diagnostics.Process.Start(p, Comnado1).WaitForExit()
+            System.Diagnostics.Process.Start(p, Comando1).WaitForExit()
             ' The key password is placed on the openssl command line as "pass:" followed by the
             ' password.
-            Dim Comnado2 As String = "pkcs8 -inform DER -in " & ArgumentoSeguro(mRutaKey) & " -passin " & ArgumentoSeguro("pass:" & mPwdKey) & " -out " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\llave.pem")
-            System.Diagnostics.Process.Start(p, Comnado2).WaitForExit()
-            Dim Comnado3 As String = "pkcs12 -export -out " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\archivo.pfx") & " -inkey " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\llave.pem") & " -in " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\certificado.pem") & " -passout " & ArgumentoSeguro("pass:" & mPwdPfx)
-            System.Diagnostics.Process.Start(p, Comnado3).WaitForExit()
+            Dim Comando2 As String = "pkcs8 -inform DER -in " & ArgumentoSeguro(mRutaKey) & " -passin " & ArgumentoSeguro("pass:" & mPwdKey) & " -out " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\llave.pem")
+            System.Diagnostics.Process.Start(p, Comando2).WaitForExit()
+            Dim Comando3 As String = "pkcs12 -export -out " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\archivo.pfx") & " -inkey " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\llave.pem") & " -in " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\certificado.pem") & " -passout " & ArgumentoSeguro("pass:" & mPwdPfx)
+            System.Diagnostics.Process.Start(p, Comando3).WaitForExit()
             System.Threading.Thread.Sleep(1000)
-            Dim Comnado5 As String = "base64 -in " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\archivo.pfx") & " -out " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\archivo.pem")
+            Dim Comando5 As String = "base64 -in " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\archivo.pfx") & " -out " & ArgumentoSeguro(System.Windows.Forms.Application.StartupPath & "\archivo.pem")
 
-            System.Diagnostics.Process.Start(p, Comnado5).WaitForExit()
+            System.Diagnostics.Process.Start(p, Comando5).WaitForExit()
             Dim pfxTemp As String = System.Windows.Forms.Application.StartupPath & "\archivo.pfx"
             mPfx = Modulo.ConvertBytes(pfxTemp)
         Catch ex As Exception
@@ -521,8 +521,8 @@ Public Class Edicom
             ReDim msTest(i)
             ' Only the bytes returned by this single Read are decoded. The buffer is Size + 1
             ' bytes long because ReDim takes the upper bound.
-            Dim imput As Integer = Zin.Read(msTest, 0, msTest.Length)
-            cadena = New UTF8Encoding().GetString(msTest, 0, imput)
+            Dim leidos As Integer = Zin.Read(msTest, 0, msTest.Length)
+            cadena = New UTF8Encoding().GetString(msTest, 0, leidos)
             If mRutaArchivoAddenda.Trim() <> "" Then
                 Modulo.GuardarCFDIConAddenda(RutaArchivos, mRutaArchivoAddenda, cadena, mDescripcionError)
             Else
