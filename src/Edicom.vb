@@ -517,7 +517,7 @@ Public Class Edicom
         ' Every entry is written to the same RutaArchivos path, so a later entry replaces an
         ' earlier one, and the function returns the text of the last entry read.
         For Each archivo In Zip
-            i = Long.Parse(archivo.Size.ToString)
+            i = archivo.Size
             ReDim msTest(i)
             ' Only the bytes returned by this single Read are decoded. The buffer is Size + 1
             ' bytes long because ReDim takes the upper bound.
@@ -694,7 +694,7 @@ Public Class Edicom
                 ' Takes the 36 characters after the second "[" in the provider's message, which is
                 ' the length of a hyphenated UUID. A message with fewer than two "[" raises an
                 ' exception inside this Catch block, and nothing here handles it.
-                UUIDQuery = arr(2).Substring(0, 36).ToString
+                UUIDQuery = arr(2).Substring(0, 36)
 
                 Dim uuidq(0) As String
                 uuidq(0) = UUIDQuery
